@@ -42,7 +42,12 @@ Public Class frmMOSDAL
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Dim ans As MsgBoxResult = MsgBox("Do you really want to quit MOSDAL Support ToolKit?", MsgBoxStyle.YesNo, "Confirm Quit?")
-        If ans.Equals(MsgBoxResult.Yes) Then Environment.Exit(0)
+        If ans.Equals(MsgBoxResult.Yes) Then
+            ' Mono lays out the owner of each closed message box again while it exits; disposed first,
+            ' this form is no longer their owner, and the exit code stays 0.
+            Dispose()
+            Environment.Exit(0)
+        End If
     End Sub
 
     Private Sub ckblRegions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
