@@ -10,7 +10,8 @@ Public Class ProgramTests
 
     Private Shared ReadOnly Form As frmMOSDAL = StartProgram()
 
-    ' What the window showed as it opened, read before the first test changes it.
+    ' What the window showed as it opened, read by the first test's constructor before it changes it
+    ' (read in a Shared initializer, the program's thread would wait for this class, and this class for it).
     Private Shared Opened As String
 
     Public Sub New()
