@@ -11,7 +11,8 @@ Public Class frmMOSDAL
     Private Sub script_Complete(ByVal exitCode As Integer) Handles MOSDALproc.ScriptDone
         btnStart.Enabled = True
         btnKill.Enabled = False
-        pgrScriptProgress.ForeColor = Color.Green
+        ' A run that Stop ended keeps its red bar.
+        If pgrScriptProgress.ForeColor <> Color.Red Then pgrScriptProgress.ForeColor = Color.Green
     End Sub
 
     Private Sub cmbxDiagnosticType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbxDiagnosticType.SelectedIndexChanged
@@ -20,11 +21,11 @@ Public Class frmMOSDAL
             Case 0
                 gbxRegions.Enabled = True
                 ckblRegions.Enabled = True
-                ' Setting this raises the list's SelectedIndexChanged event, which enables Start.
+                ' Setting this raises the list's SelectedIndexChanged event, which enables Start unless a run goes.
                 ckblRegions.SelectedIndex = 2
                 pgrScriptProgress.Maximum = 7000
             Case 1
-                btnStart.Enabled = True
+                btnStart.Enabled = Not btnKill.Enabled
                 gbxRegions.Enabled = False
                 ckblRegions.Enabled = False
                 pgrScriptProgress.Maximum = 2500
@@ -55,7 +56,8 @@ Public Class frmMOSDAL
     End Sub
 
     Private Sub ckblRegions_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ckblRegions.SelectedIndexChanged
-        btnStart.Enabled = True
+        ' Stop is on while a run goes, and Start stays off until it ends.
+        btnStart.Enabled = Not btnKill.Enabled
     End Sub
 
     Private Sub lblWelcomeMsg_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblWelcomeMsg.LinkClicked
@@ -146,6 +148,7 @@ Public Class scriptWork
 
     Public Sub KillProc()
         ' Once the process is killed, HasExited turns true and the polling loop finishes normally.
-        runningProc.Kill()
+        ' The script may have ended while Stop waited for its answer.
+        If Not runningProc.HasExited Then runningProc.Kill()
     End Sub
 End Class

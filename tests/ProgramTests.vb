@@ -45,20 +45,25 @@ Public Class ProgramTests
             Form.ckblRegions.Enabled, Form.pgrScriptProgress.Value, Form.pgrScriptProgress.Maximum))
     End Function
 
-    ' Clicks the button on the program's thread, then clicks the answer in the message box it opens.
-    Private Shared Sub ClickAndAnswer(ByVal button As Button, ByVal answer As String)
-        Form.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+    ' Clicks the button on the program's thread, then clicks the answer in the message box it opens,
+    ' after the given seconds; returns the click, whose EndInvoke throws what the click threw.
+    Private Shared Function ClickAndAnswer(ByVal button As Button, ByVal answer As String, Optional ByVal answerAfter As Integer = 0) As IAsyncResult
+        Dim click = Form.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
         Dim box As Form = Nothing
         Do While box Is Nothing
             Thread.Sleep(50)
             box = Read(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot Form AndAlso f.Visible))
         Loop
+        Thread.Sleep(answerAfter * 1000)
         box.Invoke(New MethodInvoker(Sub() box.Controls.OfType(Of Button)().Single(Function(b) b.Text = answer).PerformClick()))
-    End Sub
+        Return click
+    End Function
 
-    ' Starts a run whose script takes the given seconds, answers Stop with the given answer after
-    ' one second if one is given, and waits for its end; returns the report folder that it made.
-    Private Shared Function Run(ByVal seconds As Integer, Optional ByVal stopAnswer As String = Nothing) As String
+    ' Starts a run whose script takes the given seconds, does what is given meanwhile and checks that
+    ' Start stays off, answers Stop with the given answer after one second (and answerAfter seconds
+    ' more) if one is given, and waits for its end; returns the report folder that it made.
+    Private Shared Function Run(ByVal seconds As Integer, Optional ByVal stopAnswer As String = Nothing,
+                                Optional ByVal answerAfter As Integer = 0, Optional ByVal meanwhile As Action = Nothing) As String
         Dim before = Directory.GetDirectories(".", "MOSDAL-*")
         Environment.SetEnvironmentVariable("MOSDAL_SECONDS", seconds.ToString())
         ClickAndAnswer(Form.btnStart, "OK")
@@ -66,9 +71,13 @@ Public Class ProgramTests
             Thread.Sleep(50)
         Loop
         Assert.False(Read(Function() Form.btnStart.Enabled))
+        If meanwhile IsNot Nothing Then
+            Change(meanwhile)
+            Assert.False(Read(Function() Form.btnStart.Enabled))
+        End If
         If stopAnswer IsNot Nothing Then
             Thread.Sleep(1000)
-            ClickAndAnswer(Form.btnKill, stopAnswer)
+            Form.EndInvoke(ClickAndAnswer(Form.btnKill, stopAnswer, answerAfter))
         End If
         Do While Read(Function() Form.btnKill.Enabled)
             Thread.Sleep(100)
@@ -110,7 +119,12 @@ Public Class ProgramTests
     Public Sub NetworkDiagnosticsHandsTheChosenRegionOrElseNOAMToTheScript()
         Change(Sub() Form.cmbxDiagnosticType.SelectedIndex = 0)
         Change(Sub() Form.ckblRegions.SelectedIndex = 1)
-        Assert.StartsWith("MOSDAL-ND-EMEA-", Run(1))
+        ' Choosing a region, or the type, while the run goes leaves Start off.
+        Assert.StartsWith("MOSDAL-ND-EMEA-", Run(1, meanwhile:=Sub()
+                                                                  Form.ckblRegions.SelectedIndex = 0
+                                                                  Form.cmbxDiagnosticType.SelectedIndex = 1
+                                                              End Sub))
+        Change(Sub() Form.cmbxDiagnosticType.SelectedIndex = 0)
         Change(Sub() Form.ckblRegions.SelectedIndex = -1)
         Dim report = Run(1)
         Assert.StartsWith("MOSDAL-ND-NOAM-", report)
@@ -126,6 +140,8 @@ Public Class ProgramTests
         clock.Restart()
         Run(30, "Yes")
         Assert.True(clock.Elapsed.TotalSeconds < 10)
+        ' The script ends while Stop waits for its answer.
+        Run(2, "Yes", answerAfter:=3)
     End Sub
 
     <Fact>
